@@ -1,0 +1,220 @@
+Option Strict Off
+Option Explicit On
+
+Imports System
+Imports System.Web.Services
+Imports System.Web.Services.Protocols
+Imports System.Xml.Serialization
+
+Namespace com.google.adwords
+
+    ''' <summary>
+    ''' SOAP header whose value is carried as the text of an "email" element in the service
+    ''' namespace. The other header classes below follow the same pattern.
+    ''' </summary>
+    <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2"),  _
+     System.Xml.Serialization.XmlRootAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2", IsNullable:=false)>  _
+    Public Class email
+        Inherits System.Web.Services.Protocols.SoapHeader
+
+        ''' <summary>
+        ''' XmlText writes each string as text directly inside the header element, with no child
+        ''' elements. Several entries are written back to back with no separator.
+        ''' </summary>
+        <System.Xml.Serialization.XmlTextAttribute()>  _
+        Public Text() As String
+    End Class
+
+    <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2"),  _
+     System.Xml.Serialization.XmlRootAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2", IsNullable:=false)>  _
+    Public Class password
+        Inherits System.Web.Services.Protocols.SoapHeader
+
+        <System.Xml.Serialization.XmlTextAttribute()>  _
+        Public Text() As String
+    End Class
+
+    <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2"),  _
+     System.Xml.Serialization.XmlRootAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2", IsNullable:=false)>  _
+    Public Class responseTime
+        Inherits System.Web.Services.Protocols.SoapHeader
+
+        <System.Xml.Serialization.XmlTextAttribute()>  _
+        Public Text() As String
+    End Class
+
+    <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2"),  _
+     System.Xml.Serialization.XmlRootAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2", IsNullable:=false)>  _
+    Public Class clientEmail
+        Inherits System.Web.Services.Protocols.SoapHeader
+
+        <System.Xml.Serialization.XmlTextAttribute()>  _
+        Public Text() As String
+    End Class
+
+    <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2"),  _
+     System.Xml.Serialization.XmlRootAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2", IsNullable:=false)>  _
+    Public Class operations
+        Inherits System.Web.Services.Protocols.SoapHeader
+
+        <System.Xml.Serialization.XmlTextAttribute()>  _
+        Public Text() As String
+    End Class
+
+    <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2"),  _
+     System.Xml.Serialization.XmlRootAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2", IsNullable:=false)>  _
+    Public Class token
+        Inherits System.Web.Services.Protocols.SoapHeader
+
+        <System.Xml.Serialization.XmlTextAttribute()>  _
+        Public Text() As String
+    End Class
+
+    <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2"),  _
+     System.Xml.Serialization.XmlRootAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2", IsNullable:=false)>  _
+    Public Class useragent
+        Inherits System.Web.Services.Protocols.SoapHeader
+
+        <System.Xml.Serialization.XmlTextAttribute()>  _
+        Public Text() As String
+    End Class
+
+    <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2")>  _
+    Public Class CampaignRequest
+
+        Public id As Integer
+
+        ''' <summary>
+        ''' XmlSerializer writes id only when idSpecified is True, and sets the flag True on read
+        ''' when the element is present. If the flag is left False, no id is sent, whatever id
+        ''' holds. XmlIgnore keeps the flag itself out of the XML. Every Specified field below works
+        ''' the same way.
+        ''' </summary>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public idSpecified As Boolean
+
+        Public optInSearchNetwork As Boolean
+
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public optInSearchNetworkSpecified As Boolean
+
+        Public optInContentNetwork As Boolean
+
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public optInContentNetworkSpecified As Boolean
+
+        ''' <summary>
+        ''' A Nothing geoTargeting produces no element.
+        ''' </summary>
+        Public geoTargeting As GeoTarget
+
+        ''' <summary>
+        ''' Written as a wrapper element with one "languages" child per entry. Nothing is written as
+        ''' an explicit nil wrapper rather than left out.
+        ''' </summary>
+        <System.Xml.Serialization.XmlArrayAttribute(IsNullable:=true),  _
+         System.Xml.Serialization.XmlArrayItemAttribute("languages", IsNullable:=false)>  _
+        Public languageTargeting() As String
+
+        ''' <summary>
+        ''' There is no wrapper: each request becomes a sibling "adGroupRequests" element, so
+        ''' Nothing or an empty array writes none.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute("adGroupRequests")>  _
+        Public adGroupRequests() As AdGroupRequest
+    End Class
+
+    <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2")>  _
+    Public Class KeywordEstimate
+
+        Public id As Integer
+
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public idSpecified As Boolean
+
+        ''' <summary>
+        ''' These estimate fields have no Specified flag, so they are always written. A response
+        ''' that lacks one of these elements leaves its field at zero.
+        ''' </summary>
+        Public impressions As Integer
+
+        Public ctr As Single
+
+        Public cpc As Long
+
+        Public avgPosition As Single
+
+        Public notShownPerDay As Integer
+    End Class
+
+    <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2")>  _
+    Public Class AdGroupEstimate
+
+        Public id As Integer
+
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public idSpecified As Boolean
+
+        <System.Xml.Serialization.XmlElementAttribute("keywordEstimates")>  _
+        Public keywordEstimates() As KeywordEstimate
+    End Class
+
+    <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2")>  _
+    Public Class CampaignEstimate
+
+        Public id As Integer
+
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public idSpecified As Boolean
+
+        <System.Xml.Serialization.XmlElementAttribute("adGroupEstimates")>  _
+        Public adGroupEstimates() As AdGroupEstimate
+    End Class
+
+    <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2")>  _
+    Public Class KeywordRequest
+
+        Public id As Integer
+
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public idSpecified As Boolean
+
+        Public type As KeywordType
+
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public typeSpecified As Boolean
+
+        ''' <summary>
+        ''' text has no flag, so setting it to Nothing omits the element.
+        ''' </summary>
+        Public text As String
+
+        Public maxCpc As Long
+
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public maxCpcSpecified As Boolean
+
+        Public negative As Boolean
+
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public negativeSpecified As Boolean
+    End Class
+
+    <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2")>  _
+    Public Class AdGroupRequest
+
+        Public id As Integer
+
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public idSpecified As Boolean
+
+        Public maxCpc As Long
+
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public maxCpcSpecified As Boolean
+
+        <System.Xml.Serialization.XmlElementAttribute("keywordRequests")>  _
+        Public keywordRequests() As KeywordRequest
+    End Class
+
+End Namespace
