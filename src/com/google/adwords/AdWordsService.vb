@@ -9,6 +9,43 @@ Imports System.Xml.Serialization
 Namespace com.google.adwords
 
     ''' <summary>
+    ''' SOAP client of the traffic estimator. The endpoint comes from the environment variable
+    ''' TYPOWORDS_ESTIMATOR_URL when it is set, else it is the service's own.
+    ''' </summary>
+    <System.Web.Services.WebServiceBindingAttribute(Name:="TrafficEstimatorServiceSoapBinding", [Namespace]:="https://adwords.google.com/api/adwords/v2")>  _
+    Public Class TrafficEstimatorService
+        Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
+
+        Public useragentValue As useragent
+
+        Public emailValue As email
+
+        Public passwordValue As password
+
+        Public tokenValue As token
+
+        Public Sub New()
+            MyBase.New
+            Dim urlSetting As String = Environment.GetEnvironmentVariable("TYPOWORDS_ESTIMATOR_URL")
+            If (Not (urlSetting) Is Nothing) Then
+                Me.Url = urlSetting
+            Else
+                Me.Url = "https://adwords.google.com/api/adwords/v2/TrafficEstimatorService"
+            End If
+        End Sub
+
+        <System.Web.Services.Protocols.SoapHeaderAttribute("useragentValue"),  _
+         System.Web.Services.Protocols.SoapHeaderAttribute("emailValue"),  _
+         System.Web.Services.Protocols.SoapHeaderAttribute("passwordValue"),  _
+         System.Web.Services.Protocols.SoapHeaderAttribute("tokenValue"),  _
+         System.Web.Services.Protocols.SoapDocumentMethodAttribute("", RequestNamespace:="https://adwords.google.com/api/adwords/v2", ResponseNamespace:="https://adwords.google.com/api/adwords/v2", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function estimateKeywordList(<System.Xml.Serialization.XmlElementAttribute("keywordRequests")> ByVal keywordRequests() As KeywordRequest) As <System.Xml.Serialization.XmlElementAttribute("estimateKeywordListReturn")> KeywordEstimate()
+            Dim results() As Object = Me.Invoke("estimateKeywordList", New Object() {keywordRequests})
+            Return CType(results(0), KeywordEstimate())
+        End Function
+    End Class
+
+    ''' <summary>
     ''' SOAP header whose value is carried as the text of an "email" element in the service
     ''' namespace. The other header classes below follow the same pattern.
     ''' </summary>
@@ -122,6 +159,10 @@ Namespace com.google.adwords
         ''' </summary>
         <System.Xml.Serialization.XmlElementAttribute("adGroupRequests")>  _
         Public adGroupRequests() As AdGroupRequest
+    End Class
+
+    <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2")>  _
+    Public Class GeoTarget
     End Class
 
     <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="https://adwords.google.com/api/adwords/v2")>  _
