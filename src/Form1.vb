@@ -70,11 +70,11 @@ Public Class Form1
     End Function
     ''' <summary>
     ''' Converts whole dollars to micros, where 1 dollar is 1,000,000 micros; a bid of 3 gives
-    ''' "3000000". The multiply is done in Integer, so a bid above 2147 raises OverflowException.
+    ''' "3000000". The multiply is done in Long, so a bid above 2147 does not overflow.
     ''' </summary>
     Private Function dollar_to_micros(ByVal dollars As Integer) As String
         Dim micros As String
-        micros = dollars * 1000000
+        micros = dollars * 1000000L
         Return micros
     End Function
     ''' <summary>
@@ -420,8 +420,8 @@ Public Class Form1
         transformationRules(162, 1) = "uy"
         transformationRules(163, 0) = "z"
         transformationRules(163, 1) = "xz"
-        ' Slot 0 holds the original term and count starts at 1. The deletion step adds one entry
-        ' per character, so a term of up to 2000 characters fits.
+        ' Slot 0 holds the original term and count starts at 1. Each character adds one deletion,
+        ' at most one swap and at most nine rule substitutions, so a term of up to 181 characters fits.
         Dim corrected_terms(2000) As String
         Dim count As Integer = 1
         Dim i As Integer
@@ -445,6 +445,8 @@ Public Class Form1
             temp = term.Chars(i + 1)
             corrected_term = term.Remove(i + 1, 1)
             corrected_term = corrected_term.Insert(i, temp)
+            corrected_terms(count) = corrected_term
+            count = count + 1
         Next
         Dim n As Integer
         For i = 0 To term_len
@@ -456,6 +458,8 @@ Public Class Form1
                     ' c to x at i = 0 gives "xat".
                     corrected_term = term.Remove(i, 1)
                     corrected_term = corrected_term.Insert(i, transformationRules(n, 1))
+                    corrected_terms(count) = corrected_term
+                    count = count + 1
                 End If
             Next
         Next
@@ -525,7 +529,7 @@ Public Class Form1
                 ' text when it is added.
                 ListView1.Items(ListView1.Items.Count - 1).SubItems.Add(kwrr(i).impressions + kwrr(i).notShownPerDay)
                 ListView1.Items(ListView1.Items.Count - 1).SubItems.Add(kwrr(i).ctr.ToString())
-                ListView1.Items(ListView1.Items.Count - 1).SubItems.Add(kwrr(i).ctr.ToString())
+                ListView1.Items(ListView1.Items.Count - 1).SubItems.Add(kwrr(i).cpc.ToString())
                 traffic = kwrr(i).impressions + kwrr(i).notShownPerDay
                 TextBox6.Text = "To purchase the full version visit" + Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10) + "http://www.vendor-site.example/typowords.html"
             Next
