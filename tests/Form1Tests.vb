@@ -82,6 +82,7 @@ Public Class Form1Tests
         Dim form As Form1 = Shown()
         Field(form, "TextBox1").Text = "cat"
         Field(form, "TextBox2").Text = bid.ToString()
+        Field(form, "TextBox3").Text = "username"
         CType(Field(form, button), Button).PerformClick()
         Dim list As ListView = CType(Field(form, "ListView1"), ListView)
         Dim shownWords As String() = New String(list.Items.Count - 1) {}
