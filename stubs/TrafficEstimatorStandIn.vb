@@ -3,7 +3,6 @@
 ' from the request's own keyword text, maxCpc and match type; it is no model of real traffic.
 ' Usage: adwords-standin.exe [port]   (default 8089, listens on http://127.0.0.1:port/)
 Imports System.Globalization
-Imports System.IO
 Imports System.Net
 Imports System.Text
 Imports System.Xml
@@ -67,8 +66,9 @@ Public Class TrafficEstimatorStandIn
     Private Shared Function KeywordEstimate(ByVal keyword As XmlNode, ByVal ns As XmlNamespaceManager) As String
         Dim text As String = ChildText(keyword, ns, "text")
         If text = "" Then Throw New ApplicationException("A keyword's text is empty.")
+        Dim maxCpcText As String = ChildText(keyword, ns, "maxCpc")
         Dim maxCpc As Long = 0
-        If ChildText(keyword, ns, "maxCpc") <> "" Then maxCpc = Long.Parse(ChildText(keyword, ns, "maxCpc"), CultureInfo.InvariantCulture)
+        If maxCpcText <> "" Then maxCpc = Long.Parse(maxCpcText, CultureInfo.InvariantCulture)
         ' Broader matches reach more searches.
         Dim reach As Integer
         Select Case ChildText(keyword, ns, "type")
