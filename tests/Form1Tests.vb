@@ -9,10 +9,8 @@ Imports Xunit
 
 Public Class Form1Tests
 
-    Shared ReadOnly StandInUrl As String = StartStandIn()
-
     ' Runs the traffic estimator stand-in on a free loopback port and points the program at it.
-    Private Shared Function StartStandIn() As String
+    Shared Sub New()
         Dim probe As New TcpListener(IPAddress.Loopback, 0)
         probe.Start()
         Dim port As Integer = CType(probe.LocalEndpoint, IPEndPoint).Port
@@ -21,10 +19,8 @@ Public Class Form1Tests
         server.IsBackground = True
         server.Start()
         Thread.Sleep(500)
-        Dim url As String = "http://127.0.0.1:" & port & "/"
-        Environment.SetEnvironmentVariable("TYPOWORDS_ESTIMATOR_URL", url)
-        Return url
-    End Function
+        Environment.SetEnvironmentVariable("TYPOWORDS_ESTIMATOR_URL", "http://127.0.0.1:" & port & "/")
+    End Sub
 
     Private Shared Function Shown() As Form1
         Dim form As New Form1()
@@ -36,6 +32,14 @@ Public Class Form1Tests
     Private Shared Function Field(ByVal form As Form, ByVal name As String) As Control
         Return form.Controls(name)
     End Function
+
+    ' The login and bid fields as the window loaded them.
+    Private Shared Sub AssertLoaded(ByVal form As Form, ByVal email As String, ByVal password As String, ByVal token As String, ByVal bid As String)
+        Assert.Equal(email, Field(form, "TextBox3").Text)
+        Assert.Equal(password, Field(form, "TextBox5").Text)
+        Assert.Equal(token, Field(form, "TextBox4").Text)
+        Assert.Equal(bid, Field(form, "TextBox2").Text)
+    End Sub
 
     <Fact>
     Public Sub StartShowsIconAndFirstRunDefaults()
@@ -49,10 +53,7 @@ Public Class Form1Tests
         Dim shownIcon As New IO.MemoryStream()
         form.Icon.Save(shownIcon)
         Assert.Equal(blank.ToArray(), shownIcon.ToArray())
-        Assert.Equal("username", Field(form, "TextBox3").Text)
-        Assert.Equal("password", Field(form, "TextBox5").Text)
-        Assert.Equal("dev token", Field(form, "TextBox4").Text)
-        Assert.Equal("3", Field(form, "TextBox2").Text)
+        AssertLoaded(form, "username", "password", "dev token", "3")
         form.Dispose()
     End Sub
 
@@ -67,10 +68,7 @@ Public Class Form1Tests
         Assert.NotEqual("secret", GetSetting("TypoWords", "Settings", "password"))
         Assert.NotEqual("tok-123", GetSetting("TypoWords", "Settings", "token"))
         form = Shown()
-        Assert.Equal("me@example.com", Field(form, "TextBox3").Text)
-        Assert.Equal("secret", Field(form, "TextBox5").Text)
-        Assert.Equal("tok-123", Field(form, "TextBox4").Text)
-        Assert.Equal("7", Field(form, "TextBox2").Text)
+        AssertLoaded(form, "me@example.com", "secret", "tok-123", "7")
         form.Dispose()
     End Sub
 
