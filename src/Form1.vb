@@ -506,13 +506,15 @@ Public Class Form1
         ReDim tok(0)
         tok(0) = TextBox4.Text
         ts.tokenValue.Text = tok
-        ' If the service call fails, only the message and source go to the console. kwrr stays
-        ' Nothing, so the list is left empty and the buttons are still re-enabled below.
+        ' If the service call fails, the message is shown in a message box and, with the source,
+        ' written to the console. kwrr stays Nothing, so the list is left empty and the buttons
+        ' are still re-enabled below.
         Try
             kwrr = ts.estimateKeywordList(kwrq)
         Catch ex As Exception
             System.Console.WriteLine(ex.Message)
             System.Console.WriteLine(ex.Source)
+            MessageBox.Show(ex.Message, Me.Text)
         End Try
         Dim i As Integer
         Dim traffic As Integer

@@ -117,11 +117,24 @@ Public Class Form1Tests
     <Theory>
     <InlineData("", "username")>
     <InlineData("cat", "")>
-    Public Sub RefusedEstimateLeavesListEmptyAndButtonsEnabled(ByVal keyword As String, ByVal email As String)
+    Public Sub RefusedEstimateIsShownLeavesListEmptyAndButtonsEnabled(ByVal keyword As String, ByVal email As String)
         Dim form As Form1 = Shown()
         Field(form, "TextBox1").Text = keyword
         Field(form, "TextBox3").Text = email
+        ' Closes the message box that the refusal brings up, and notes that it came.
+        Dim dialogShown As Boolean = False
+        Dim closer As New System.Windows.Forms.Timer()
+        closer.Interval = 200
+        AddHandler closer.Tick, Sub()
+                                    Dim open As Form
+                                    For Each open In Application.OpenForms.Cast(Of Form)().ToArray()
+                                        If Not open Is form Then dialogShown = True : open.Close()
+                                    Next
+                                End Sub
+        closer.Start()
         CType(Field(form, "Button2"), Button).PerformClick()
+        closer.Stop()
+        Assert.True(dialogShown)
         Assert.Equal(0, CType(Field(form, "ListView1"), ListView).Items.Count)
         Assert.True(Field(form, "Button1").Enabled And Field(form, "Button2").Enabled And Field(form, "Button3").Enabled)
         form.Dispose()
