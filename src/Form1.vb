@@ -463,7 +463,7 @@ Public Class Form1
                 End If
             Next
         Next
-        Dim keyword(count) As KeywordRequest
+        Dim keyword(count - 1) As KeywordRequest
         ' Every variant gets the same bid and match type.
         For i = 0 To count - 1
             keyword(i) = New KeywordRequest()
