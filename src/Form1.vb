@@ -35,7 +35,7 @@ Public Class Form1
         TextBox5.Text = UnprotectSetting(GetSetting("TypoWords", "Settings", "password", "password"))
         TextBox4.Text = UnprotectSetting(GetSetting("TypoWords", "Settings", "token", "dev token"))
         TextBox2.Text = GetSetting("TypoWords", "Settings", "bid", "3")
-        TextBox6.Text = "To purchase the full version visit" + Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10) + "http://www.vendor-site.example/typowords.html"
+        TextBox6.Text = "To purchase the full version visit" + vbCrLf + "http://www.vendor-site.example/typowords.html"
     End Sub
     Private Sub Form1_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles MyBase.Closing
         ' Saved on every close, including any default text still in the boxes; only the password
@@ -533,7 +533,7 @@ Public Class Form1
                 ListView1.Items(ListView1.Items.Count - 1).SubItems.Add(kwrr(i).ctr.ToString())
                 ListView1.Items(ListView1.Items.Count - 1).SubItems.Add(kwrr(i).cpc.ToString())
                 traffic = kwrr(i).impressions + kwrr(i).notShownPerDay
-                TextBox6.Text = "To purchase the full version visit" + Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10) + "http://www.vendor-site.example/typowords.html"
+                TextBox6.Text = "To purchase the full version visit" + vbCrLf + "http://www.vendor-site.example/typowords.html"
             Next
         End If
         ' Undoes the disabling done at the start of CreateTypos.
