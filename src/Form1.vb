@@ -427,7 +427,6 @@ Public Class Form1
         Dim i As Integer
         Dim term_len As Integer
         term_len = term.Length - 1
-        corrected_term = term
         corrected_terms(0) = term
         ' An empty term gives term_len = -1, so no loop runs and only the original is sent. For
         ' "cat" this step adds "at", "ct" and "ca", leaving count at 4.
@@ -517,7 +516,6 @@ Public Class Form1
             MessageBox.Show(ex.Message, Me.Text)
         End Try
         Dim i As Integer
-        Dim traffic As Integer
         ListView1.Items.Clear()
         ' Cleared before the results are filled in, and set again for each result row, so it stays
         ' blank when no results come back.
@@ -532,7 +530,6 @@ Public Class Form1
                 ListView1.Items(ListView1.Items.Count - 1).SubItems.Add(kwrr(i).impressions + kwrr(i).notShownPerDay)
                 ListView1.Items(ListView1.Items.Count - 1).SubItems.Add(kwrr(i).ctr.ToString())
                 ListView1.Items(ListView1.Items.Count - 1).SubItems.Add(kwrr(i).cpc.ToString())
-                traffic = kwrr(i).impressions + kwrr(i).notShownPerDay
                 TextBox6.Text = "To purchase the full version visit" + vbCrLf + "http://www.vendor-site.example/typowords.html"
             Next
         End If
